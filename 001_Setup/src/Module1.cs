@@ -1,0 +1,42 @@
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using System;
+using System.Runtime.CompilerServices;
+using System.Threading;
+
+namespace Setup
+{
+  [StandardModule]
+  internal sealed class Module1
+  {
+    [STAThread]
+    public static void Main()
+    {
+      // The doubled quotes make the literal pass /v""/qn"" to setup.
+      string str1 = "setupX86.exe /s /v\"\"/qn\"\"";
+      string str2 = "setupX64.exe /s /v\"\"/qn\"\"";
+      object objectValue = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
+      if (Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W832.FLG"))
+      {
+        Interaction.Shell("cmd /c " + str1, AppWinStyle.Hide, false, -1);
+        Thread.Sleep(5000);
+        Thread.Sleep(5000);
+        Thread.Sleep(1500);
+        Interaction.MsgBox((object) "Installation Completed!", MsgBoxStyle.OkOnly, (object) null);
+      }
+      else
+      {
+        // With neither flag file present, Main exits without running setup or showing any message.
+        if (!Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W864.FLG"))
+          return;
+        // Shell is called with Wait = false, so this returns at once; the message below relies
+        // only on the fixed sleeps, 5000 + 5000 + 1500 = 11.5 seconds, not on setup finishing.
+        Interaction.Shell("cmd /c " + str2, AppWinStyle.Hide, false, -1);
+        Thread.Sleep(5000);
+        Thread.Sleep(5000);
+        Thread.Sleep(1500);
+        Interaction.MsgBox((object) "Installation Completed!", MsgBoxStyle.OkOnly, (object) null);
+      }
+    }
+  }
+}
