@@ -18,7 +18,7 @@ namespace Setup
       object objectValue = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
       if (Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W832.FLG"))
       {
-        Interaction.Shell("cmd /c " + str1, AppWinStyle.Hide, false, -1);
+        Interaction.Shell("cmd /c " + str1, AppWinStyle.Hide, true, -1);
         Thread.Sleep(5000);
         Thread.Sleep(5000);
         Thread.Sleep(1500);
@@ -29,9 +29,8 @@ namespace Setup
         // With neither flag file present, Main exits without running setup or showing any message.
         if (!Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W864.FLG"))
           return;
-        // Shell is called with Wait = false, so this returns at once; the message below relies
-        // only on the fixed sleeps, 5000 + 5000 + 1500 = 11.5 seconds, not on setup finishing.
-        Interaction.Shell("cmd /c " + str2, AppWinStyle.Hide, false, -1);
+        // Shell is called with Wait = true, so the message below comes only after setup ends.
+        Interaction.Shell("cmd /c " + str2, AppWinStyle.Hide, true, -1);
         Thread.Sleep(5000);
         Thread.Sleep(5000);
         Thread.Sleep(1500);
