@@ -13,12 +13,12 @@ namespace Setup
     public static void Main()
     {
       // The doubled quotes make the literal pass /v""/qn"" to setup.
-      string str1 = "setupX86.exe /s /v\"\"/qn\"\"";
-      string str2 = "setupX64.exe /s /v\"\"/qn\"\"";
+      string setupX86 = "setupX86.exe /s /v\"\"/qn\"\"";
+      string setupX64 = "setupX64.exe /s /v\"\"/qn\"\"";
       object objectValue = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
       if (Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W832.FLG"))
       {
-        Interaction.Shell("cmd /c " + str1, AppWinStyle.Hide, true, -1);
+        Interaction.Shell("cmd /c " + setupX86, AppWinStyle.Hide, true, -1);
         Thread.Sleep(5000);
         Thread.Sleep(5000);
         Thread.Sleep(1500);
@@ -30,7 +30,7 @@ namespace Setup
         if (!Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W864.FLG"))
           return;
         // Shell is called with Wait = true, so the message below comes only after setup ends.
-        Interaction.Shell("cmd /c " + str2, AppWinStyle.Hide, true, -1);
+        Interaction.Shell("cmd /c " + setupX64, AppWinStyle.Hide, true, -1);
         Thread.Sleep(5000);
         Thread.Sleep(5000);
         Thread.Sleep(1500);
