@@ -1,7 +1,6 @@
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
-using System.Runtime.CompilerServices;
 using System.Threading;
 
 namespace Setup
@@ -15,7 +14,7 @@ namespace Setup
       // The doubled quotes make the literal pass /v""/qn"" to setup.
       string setupX86 = "setupX86.exe /s /v\"\"/qn\"\"";
       string setupX64 = "setupX64.exe /s /v\"\"/qn\"\"";
-      object objectValue = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
+      object shell = Interaction.CreateObject("WScript.Shell", "");
       if (Microsoft.VisualBasic.FileIO.FileSystem.FileExists("C:\\System.sav\\Flags\\W832.FLG"))
       {
         Interaction.Shell("cmd /c " + setupX86, AppWinStyle.Hide, true, -1);
