@@ -21,7 +21,7 @@ namespace Setup
         Thread.Sleep(5000);
         Thread.Sleep(5000);
         Thread.Sleep(1500);
-        Interaction.MsgBox((object) "Installation Completed!", MsgBoxStyle.OkOnly, (object) null);
+        Interaction.MsgBox("Installation Completed!", MsgBoxStyle.OkOnly, null);
       }
       else
       {
@@ -33,7 +33,7 @@ namespace Setup
         Thread.Sleep(5000);
         Thread.Sleep(5000);
         Thread.Sleep(1500);
-        Interaction.MsgBox((object) "Installation Completed!", MsgBoxStyle.OkOnly, (object) null);
+        Interaction.MsgBox("Installation Completed!", MsgBoxStyle.OkOnly, null);
       }
     }
   }
